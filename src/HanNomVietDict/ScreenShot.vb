@@ -1,0 +1,23 @@
+Imports System.Drawing.Imaging
+Imports System.Drawing.Drawing2D
+Imports System.Drawing
+
+Namespace HanNomVietDict
+Class ScreenShot
+    Public Shared Sub CaptureImage(ByVal SourcePoint As Point, ByVal DestinationPoint As Point, ByVal SelectionRectangle As Rectangle, ByVal FilePath As String)
+        ' A zero width or height makes the Bitmap constructor throw. Clipboard.SetImage needs an
+        ' STA thread.
+        Using bitmap As New Bitmap(SelectionRectangle.Width, SelectionRectangle.Height)
+            Using g1 As Graphics = Graphics.FromImage(bitmap)
+                g1.CopyFromScreen(SourcePoint, DestinationPoint, SelectionRectangle.Size)
+            End Using
+
+            If bitmap IsNot Nothing Then
+                Clipboard.SetImage(CType(bitmap, Image))
+            End If
+
+        End Using
+
+    End Sub
+End Class
+End Namespace
