@@ -4,7 +4,7 @@ Friend Module Program
     ''' The main entry point for the application.
     ''' </summary>
     <STAThread()> _
-    Private Sub Main()
+    Public Sub Main()
         Application.EnableVisualStyles()
         ' This must run before any window is created, or WinForms throws.
         Application.SetCompatibleTextRenderingDefault(False)

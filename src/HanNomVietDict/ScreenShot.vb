@@ -4,7 +4,7 @@ Imports System.Drawing
 
 Namespace HanNomVietDict
 Class ScreenShot
-    Public Shared Sub CaptureImage(ByVal SourcePoint As Point, ByVal DestinationPoint As Point, ByVal SelectionRectangle As Rectangle, ByVal FilePath As String)
+    Public Shared Sub CaptureImage(ByVal SourcePoint As System.Drawing.Point, ByVal DestinationPoint As System.Drawing.Point, ByVal SelectionRectangle As Rectangle, ByVal FilePath As String)
         ' A zero width or height makes the Bitmap constructor throw. Clipboard.SetImage needs an
         ' STA thread.
         Using bitmap As New Bitmap(SelectionRectangle.Width, SelectionRectangle.Height)
