@@ -47,9 +47,7 @@ Namespace OBTARIX.Business
         ''' TypeInitializationException, and after that every member of dicConfig fails.
         ''' </summary>
         Shared Sub New()
-            m_settingsPath = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
-            m_settingsPath += "\Settings.xml"
-            m_settingsPath = m_settingsPath.Substring(6)
+            m_settingsPath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Settings.xml")
 
             If Not System.IO.File.Exists(m_settingsPath) Then
                 Throw New System.IO.FileNotFoundException(m_settingsPath + " could not be found.")
@@ -91,9 +89,7 @@ Namespace OBTARIX.Business
         ''' </summary>
         Public Shared Sub setValue(ByVal strTag As String)
 
-            m_settingsPath = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
-            m_settingsPath += "\Settings.xml"
-            m_settingsPath = m_settingsPath.Substring(6)
+            m_settingsPath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Settings.xml")
             If Not System.IO.File.Exists(m_settingsPath) Then
                 Throw New System.IO.FileNotFoundException(m_settingsPath & "File Config could not be found or changed.")
             End If
@@ -111,9 +107,7 @@ Namespace OBTARIX.Business
 
         Public Shared Sub addKeyValue(ByVal strTag As String)
             m_settings.Add("HS_nomWEB", "www.dictionary.example")
-            m_settingsPath = System.IO.Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
-            m_settingsPath += "\Settings.xml"
-            m_settingsPath = m_settingsPath.Substring(6)
+            m_settingsPath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "Settings.xml")
             If Not System.IO.File.Exists(m_settingsPath) Then
                 Throw New System.IO.FileNotFoundException(m_settingsPath + " could not be found.")
             End If
@@ -151,8 +145,9 @@ Namespace OBTARIX.Business
         '=================================== Update ==============================
         ' UI windows change size
         Public Shared Sub setFormType(ByVal lsbWord As ListBox, ByVal lsbWordSame As ListBox, ByVal bState As Boolean)
-            ' A True state narrows lsbWord but does not make lsbWordSame visible again.
+            ' A True state narrows lsbWord and shows lsbWordSame beside it.
             If bState = True Then
+                lsbWordSame.Visible = True
                 lsbWord.Size = New Size(134, 66)
             Else
                 lsbWordSame.Visible = False
@@ -181,7 +176,7 @@ Namespace OBTARIX.Business
         'add config file to dict.dat bu dung SQLite
 
         Public Shared Sub loadConfigSQLite()
-            Dim strConnect As String = "Data Source=" & Application.StartupPath & "\HSdict.dat;Version=3;New=False;Compress=True;"
+            Dim strConnect As String = "Data Source=" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "HSdict.dat") & ";Version=3;New=False;Compress=True;"
             Dim strQuery As String = "select * from hs_config"
 
             Dim conn As New SQLiteConnection(strConnect)
@@ -204,7 +199,7 @@ Namespace OBTARIX.Business
         End Sub
 
         Public Shared Sub saveConfigSQLite()
-            Dim strConnect As String = "Data Source=" & Application.StartupPath & "\HSdict.dat;Version=3;New=False;Compress=True;"
+            Dim strConnect As String = "Data Source=" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "HSdict.dat") & ";Version=3;New=False;Compress=True;"
             Dim strQuery As String = "select * from hs_config"
 
             Dim conn As New SQLiteConnection(strConnect)
@@ -219,7 +214,7 @@ Namespace OBTARIX.Business
                 da.Fill(ds, "hs_config")
                 Dim dt As DataTable = ds.Tables("hs_config")
                 napCauHinh.Copy()
-                da.Update(ds, "hs_config")
+                da.Update(napCauHinh)
             Catch ex As Exception
                 Console.WriteLine("Error: " & ex.ToString)
             Finally
@@ -234,7 +229,7 @@ Namespace OBTARIX.Business
             localRow("KeyName") = skey
             localRow("KeyValue") = sval
             napCauHinh.Rows.Add(localRow)
-            saveConfig()
+            saveConfigSQLite()
         End Sub
     End Class
 
