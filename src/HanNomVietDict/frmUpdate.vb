@@ -46,7 +46,7 @@ Public Class frmUpdate
 
         ' An existing code blocks the save, so this path never reaches AddOrUpdate for a known
         ' code.
-        Dim dtResult As DataTable = businessDict.GetViet(ma_so)
+        Dim dtResult As DataTable = businessDict.GetMaSo(ma_so)
         If (dtResult.Rows.Count > 0) Then
             MessageBox.Show("Mã số đã tồn tại!")
         Else

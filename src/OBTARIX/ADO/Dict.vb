@@ -48,6 +48,17 @@ Friend Class Dict
     End Function
 
 
+    ''' <summary>
+    ''' The record of chimuc whose code is maso, such as "U+4E00".
+    ''' </summary>
+    Public Function GetMaSo(ByVal maso As String) As DataTable
+        da = New SQLiteDataAdapter("SELECT * FROM chimuc WHERE maso like @maso", Conn)
+        da.SelectCommand.Parameters.AddWithValue("@maso", maso)
+        Dim dt As New DataTable
+        da.Fill(dt)
+        Return dt
+    End Function
+
     Public Function GetNom(ByVal keyWord As String) As DataTable
         Try
             Dim strSql As String = "SELECT  * FROM CHIMUC WHERE amnom like  @kw OR amnom LIKE '% ' || @kw OR amnom LIKE @kw || ' %' OR amnom LIKE '% ' || @kw || ' %'  LIMIT 10 "
@@ -160,7 +171,8 @@ Friend Class Dict
                     Else
                         strSql = "SELECT * FROM td_nqh  WHERE [phienam] LIKE @kw "
                     End If
-
+                Case 5
+                    strSql = "SELECT * FROM hs_tdhv_nqh WHERE [tu] like @kw"
             End Select
             da = New SQLiteDataAdapter(strSql, Conn)
             da.SelectCommand.Parameters.AddWithValue("@kw", If(dictType < 2, maso, keyword))
