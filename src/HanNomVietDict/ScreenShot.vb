@@ -13,7 +13,9 @@ Class ScreenShot
             End Using
 
             If bitmap IsNot Nothing Then
-                Clipboard.SetImage(CType(bitmap, Image))
+                ' Mono's clipboard keeps the image object itself, so it gets a copy that outlives
+                ' the Using.
+                Clipboard.SetImage(CType(bitmap.Clone(), Image))
             End If
 
         End Using
