@@ -17,7 +17,9 @@ Namespace Microsoft.VisualBasic.Compatibility.VB6
                 m_Path = value
                 Items.Clear()
                 If Not Directory.Exists(value) Then Exit Property
-                For Each f As String In Directory.GetFiles(value, m_Pattern)
+                Dim names As String() = Directory.GetFiles(value, m_Pattern)
+                Array.Sort(names, StringComparer.OrdinalIgnoreCase)
+                For Each f As String In names
                     Items.Add(System.IO.Path.GetFileName(f))
                 Next
             End Set
