@@ -1,0 +1,110 @@
+Imports System.IO
+Imports System.Reflection
+Imports HanNomVietDict
+
+''' <summary>J6-J11: the tools the main window's menu opens.</summary>
+Public Class ToolTests
+
+    <Fact>
+    Public Sub J6_UpdateWarnsRefusesAnExistingCodeAndSavesANewOne()
+        Ui.Run(Sub()
+                   Dim f As frmDict = Ui.OpenMain()
+                   f.mnuUpdate.PerformClick()
+                   Dim u As frmUpdate = Ui.OpenForm(Of frmUpdate)()
+                   Dim save As Button = Ui.Find(Of Button)(u, "btnSave")
+                   Ui.Find(Of TextBox)(u, "txtMaso").Text = "U+7537"
+                   save.PerformClick()
+                   Ui.Find(Of TextBox)(u, "txtNghia").Text = "* Con trai."
+                   Ui.Find(Of TextBox)(u, "txtMaso").Text = "U+6F22"
+                   save.PerformClick()
+                   Ui.Find(Of TextBox)(u, "txtMaso").Text = "U+7537"
+                   Ui.Find(Of TextBox)(u, "txtCangjie").Text = "wks"
+                   Ui.Find(Of TextBox)(u, "txtAmhanviet").Text = "nam"
+                   save.PerformClick()
+                   save.PerformClick()
+                   Assert.Equal({"Nhập đủ thông tin trước khi lưu!", "Mã số đã tồn tại!", "Cập nhật thành công!", "Mã số đã tồn tại!"}, Ui.Messages)
+                   ' The new record is in the Cangjie index and among the characters of its reading.
+                   f.cmbType.SelectedIndex = 0
+                   f.txtWord.Text = "w"
+                   Assert.Equal({"wks-U+7537"}, f.lsbWord.Items.Cast(Of String))
+                   f.cmbType.SelectedIndex = 1
+                   f.txtWord.Text = "nam"
+                   f.lsbWord.SelectedIndex = 0
+                   Assert.Equal({"南", "喃", "男"}, f.lsbWordSame.Items.Cast(Of String))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J7_GlyphImageIsDrawnSavedAndCopied()
+        Ui.Run(Sub()
+                   Dim f As frmDict = Ui.OpenMain()
+                   f.mnuFontImage.PerformClick()
+                   Dim g As GetFontImage = Ui.OpenForm(Of GetFontImage)()
+                   Dim png As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "temp.png")
+                   File.Delete(png)
+                   Ui.Find(Of TextBox)(g, "textBox1").Text = "漢"
+                   Dim pic As Bitmap = CType(Ui.Find(Of PictureBox)(g, "pictureFontBox").Image, Bitmap)
+                   Assert.True(Enumerable.Range(0, pic.Width).Any(Function(x) Enumerable.Range(0, pic.Height).Any(Function(y) pic.GetPixel(x, y).R < 128)))
+                   Ui.Find(Of Button)(g, "button1").PerformClick()
+                   Assert.True(File.Exists(png))
+                   Assert.Equal("Đã ghi ra file: " & png, Ui.Find(Of TextBox)(g, "textBox2").Text)
+                   Clipboard.Clear()
+                   Ui.Find(Of Button)(g, "button3").PerformClick()
+                   Assert.True(Clipboard.ContainsImage())
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J8_RecordingNotesNameTheRecordingsWithNoProcessedCopy()
+        ' The tool's Windows folders are, here, names in the current folder.
+        Dim rec As String = "D:\My Documents\DebugGhiAmHN\Recordings"
+        Directory.CreateDirectory(rec)
+        For Each n As String In {"a.wav", "b.wav", "c.wav", "d.wav", "e.wav", "note.txt"}
+            File.WriteAllText(Path.Combine(rec, n), "")
+        Next
+        File.WriteAllText("D:\My Documents\DebugGhiAmHN\Temp\d.wav", "")
+        Ui.Run(Sub()
+                   Ui.OpenMain().mnuSoundCut.PerformClick()
+                   Dim s As SoundCutTool = Ui.OpenForm(Of SoundCutTool)()
+                   Assert.Equal({"a.wav", "b.wav", "c.wav", "d.wav", "e.wav"}, Ui.Find(Of ListBox)(s, "fileListBox1").Items.Cast(Of String))
+                   Ui.Find(Of Button)(s, "button1").PerformClick()
+               End Sub)
+        Assert.Equal({"c", "e"}, File.ReadAllLines(rec & "\ghichu.txt"))
+        Assert.Equal({"XONG"}, Ui.Messages)
+    End Sub
+
+    <Fact>
+    Public Sub J9_ClickSeeOpensAndBuildsThePageOfTheFirstHanCharacter()
+        Ui.Run(Sub()
+                   Ui.OpenMain().mnuClickSee.PerformClick()
+                   Dim c As ClickServer = ClickServer.DefInstance
+                   Assert.True(c.Visible)
+                   c.Text1.Text = "xem: 汉字 nhé"
+                   ' The page goes to the Windows browser engine, which has no document here.
+                   Assert.Throws(Of NullReferenceException)(Sub() c.BatChu3())
+                   Assert.Equal("汉", c.RichTextBox1.Text)
+                   Dim lookup As MethodInfo = GetType(ClickServer).GetMethod("GetNghiaByDictType", BindingFlags.NonPublic Or BindingFlags.Instance)
+                   Dim dt As DataTable = CType(lookup.Invoke(c, {0, "U+6C49"}), DataTable)
+                   Assert.Equal("U+6F22", dt.Rows(0)("maso"))
+                   Assert.Contains("Sông Hán.", frmDict.parserHTML("汉", dt.Rows(0)("Nghia").ToString & "<hr>"))
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J10_ScreenshotPutsTheWindowOnTheClipboard()
+        Ui.Run(Sub()
+                   Dim f As frmDict = Ui.OpenMain()
+                   Clipboard.Clear()
+                   f.mnuScreenShot.PerformClick()
+                   ' Mono's clipboard says it holds an image but gives none back.
+                   Assert.True(Clipboard.ContainsImage())
+               End Sub)
+    End Sub
+
+    <Fact>
+    Public Sub J11_SystemInfoShowsTheMachinesFacts()
+        Ui.Run(Sub() Ui.OpenMain().mnuSysInfo.PerformClick())
+        Assert.StartsWith("THÔNG TIN HỆ THỐNG - SYSTEM INFO", Ui.Messages.Single())
+        Assert.Contains("Machine name : " & Environment.MachineName, Ui.Messages.Single())
+    End Sub
+End Class
