@@ -56,6 +56,10 @@ Public Class MainWindowTests
                    f.lsbWord.SelectedIndex = 0
                    Assert.Contains("河", f.strHTMLValue)
                    Assert.Contains("Sông.<br>Sông Hoàng Hà", f.strHTMLValue)
+                   ' 汉 is simplified: big5gb gives 漢, whose meaning is shown.
+                   f.txtWord.Text = "ee"
+                   f.lsbWord.SelectedIndex = 0
+                   Assert.Contains("Sông Hán.", f.strHTMLValue)
                    f.cmbDict.SelectedIndex = 3
                    f.txtWord.Text = "hé"
                    f.lsbWord.SelectedIndex = 0
@@ -125,16 +129,5 @@ Public Class MainWindowTests
         Dim page As String = frmDict.parserHTML(ChrW(&HD846) & ChrW(&HDE38), "* a/b")
         Assert.Contains("<a style='font-size:20px'>" & ChrW(&HD846) & ChrW(&HDE38) & "</a>", page)
         Assert.Contains("a<br>b", page)
-    End Sub
-
-    <Fact>
-    Public Sub GetNghiaByDictType_ASimplifiedCharacterFindsItsTraditionalMeaning()
-        Ui.Run(Sub()
-                   Dim f As frmDict = Ui.OpenMain()
-                   f.cmbType.SelectedIndex = 0
-                   f.txtWord.Text = "ee"
-                   f.lsbWord.SelectedIndex = 0
-                   Assert.Contains("Sông Hán.", f.strHTMLValue)
-               End Sub)
     End Sub
 End Class
