@@ -31,14 +31,12 @@ Public Class frmDict
         businessDict.setConnection(_cnn)
         cmbDict.SelectedIndex = 0
         cmbType.SelectedIndex = 1
-        dicConfig.setFormType(lsbWord, lsbWordSame, False)
     End Sub
 
     ' Lists the index entries that begin with the typed text.
     Private Sub txtWord_TextChanged(ByVal sender As Object, ByVal e As EventArgs) Handles txtWord.TextChanged, cmbDict.SelectedIndexChanged, cmbType.SelectedIndexChanged
         lsbWord.Items.Clear()
         dicConfig.setFormType(lsbWord, lsbWordSame, False)
-        cmbType.Enabled = (cmbDict.SelectedIndex = 0)
         If txtWord.Text = "" OrElse cmbType.SelectedIndex < 0 Then Exit Sub
         For Each dr As DataRow In businessDict.GetChuoiIndex(cmbDict.SelectedIndex, cmbType.SelectedIndex + 1, txtWord.Text).Rows
             lsbWord.Items.Add(dr(0).ToString)
