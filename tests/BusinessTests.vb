@@ -66,8 +66,8 @@ Public Class BusinessTests
     Public Sub J14_UtilityCutsLinesJoinsPathsAndJumpsInLists()
         Assert.Equal("30", dicUtility.getSubLine("30 口", " "))
         Assert.Throws(Of ArgumentOutOfRangeException)(Function() dicUtility.getSubLine("30", " "))
-        ' As documented, the path keeps the "file:" of the assembly's CodeBase.
-        Assert.Equal("file:" & AppDomain.CurrentDomain.BaseDirectory.TrimEnd("/"c) & "\HSdict.dat", dicUtility.getPath("HSdict.dat"))
+        Assert.Equal(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "HSdict.dat"), dicUtility.getPath("HSdict.dat"))
+        Assert.True(File.Exists(dicUtility.getPath("HSdict.dat")))
         Ui.Run(Sub()
                    Dim f As New Form
                    Dim lb As New ListBox With {.Height = 66}

@@ -37,11 +37,7 @@ Namespace OBTARIX.Business
 
         Public Shared Function getPath(ByVal strFileName As String) As String
             Dim strPath As String
-            strPath = Path.GetDirectoryName _
-                (System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase)
-
-            ' The result keeps the "file:\" prefix from the CodeBase path.
-            strPath = strPath & "\" & strFileName
+            strPath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strFileName)
             Return strPath
 
         End Function
