@@ -122,8 +122,10 @@ Partial Public Class ClickServer
                 Exit For
             End If
         Next i
-        ' Only the first UTF-16 unit is looked up, and an empty s throws here.
-        s = s.Substring(0, 1)
+        ' Text with no Han character leaves nothing to look up.
+        If s = "" Then Exit Sub
+        ' A character beyond U+FFFF is a surrogate pair, and both its units are looked up.
+        s = s.Substring(0, If(Char.IsSurrogatePair(s, 0), 2, 1))
         RichTextBox1.Text = s
         Dim sC As New OBTARIX.Business.SurrogateClass
         ' The key format is "U+" plus uppercase hex, with the trailing space trimmed. For example,
@@ -146,7 +148,7 @@ Partial Public Class ClickServer
             strHTMLValue = strHTMLValue & data.Rows(0)("Nghia").ToString & "<hr>"
         End If
         'Hiển thị trong cửa sổ popup 
-        strTmpValue = strTmpValue & (ChrW(Int32.Parse(strWord.Substring(2), Globalization.NumberStyles.HexNumber) And &HFFFF))
+        strTmpValue = strTmpValue & New OBTARIX.Business.SurrogateClass().HexToSurrogate(strWord.Substring(2))
         strHTMLValue = frmDict.parserHTML(strTmpValue, strHTMLValue)
 
         If strHTMLValue = "" Then
@@ -165,24 +167,26 @@ Partial Public Class ClickServer
         ' OpenNew(True) replaces the content of an existing document.
         If wb.Document <> Nothing Then
             wb.Document.OpenNew(True)
+            ' Write content in webBrowser.
+            wb.Document.Write(mean)
         Else
-            wb.Navigate("about:blank")
+            ' Navigation is asynchronous, so a browser with no document yet takes the page as its
+            ' text.
+            wb.DocumentText = mean
         End If
-        ' Write content in webBrowser.
-        wb.Document.Write(mean)
         If wb.Document <> Nothing Then
         End If
     End Sub
     ''' <summary>
     ''' The lookup has two steps. If big5gb has a row whose gb column matches, the key becomes the
-    ''' hex of the first char of that row's first column. The key is then matched against maso. The
-    ''' relative Data Source resolves against the current directory, not StartupPath.
+    ''' hex of the first char of that row's first column. The key is then matched against maso in
+    ''' the HSdict.dat beside App.exe.
     ''' </summary>
     Private Function GetNghiaByDictType(ByVal dictType As Integer, _
             ByVal keyword As String) As DataTable
         Try
-            Dim strTmpConvert As String = (ChrW(Int32.Parse(keyword.Substring(2), Globalization.NumberStyles.HexNumber) And &HFFFF)).ToString
-            Dim connStr As String = "Data Source=HSdict.dat;Version=3;New=False;Compress=True;"
+            Dim strTmpConvert As String = New OBTARIX.Business.SurrogateClass().HexToSurrogate(keyword.Substring(2))
+            Dim connStr As String = "Data Source=" & OBTARIX.Business.dicUtility.getPath("HSdict.dat") & ";Version=3;New=False;Compress=True;"
 
             Dim query As String = "SELECT * FROM big5gb  WHERE gb LIKE @gb"
             Dim da As New SQLite.SQLiteDataAdapter(query, connStr)
@@ -207,6 +211,8 @@ Partial Public Class ClickServer
         End Try
     End Function
     Private Sub toolStripClk_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles toolStripClk.MouseMove
+        ' Only a drag with the left button moves the form.
+        If e.Button <> MouseButtons.Left Then Exit Sub
         ReleaseCapture()
         ' With mouse capture released, sending WM_NCLBUTTONDOWN with hit test 2 (HTCAPTION) lets
         ' the tool strip drag the borderless form.

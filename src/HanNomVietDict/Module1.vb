@@ -98,7 +98,7 @@ Module Module1
     Public Declare Function MyFocus Lib "user32" Alias "SetFocus" (ByVal hwnd As Long) As Integer
     Public Declare Function SendMessage Lib "user32" Alias "SendMessageA" (ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     Public Declare Function FindWindow Lib "user32" Alias "FindWindowA" (ByVal lpClassName As String, ByVal lpWindowName As String) As Integer
-    Public Declare Function SetWindowPos Lib "user32" Alias "SetWindowPos" (ByVal hwnd As Long, ByVal hWndInsertAfter As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As Integer
+    Public Declare Function SetWindowPos Lib "user32" Alias "SetWindowPos" (ByVal hwnd As IntPtr, ByVal hWndInsertAfter As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As Integer
     Public Declare Function GetWindow Lib "user32" (ByVal hwnd As Long, ByVal wFlag As Long) As Long
 
     <DllImport("KERNEL32.DLL", EntryPoint:="SetProcessWorkingSetSize", SetLastError:=True, CallingConvention:=CallingConvention.StdCall)>
@@ -109,7 +109,7 @@ Module Module1
     Friend Function GetCurrentProcess() As IntPtr
     End Function
 
-    Public Declare Function ShowWindow Lib "user32" (ByVal hwnd As Long, ByVal nCmdShow As Long) As Integer
+    Public Declare Function ShowWindow Lib "user32" (ByVal hwnd As IntPtr, ByVal nCmdShow As Integer) As Integer
     Public Declare Function PostMessage Lib "user32" Alias "PostMessageA" (ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     Public Declare Function PostMessageW Lib "user32" (ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
 
@@ -268,8 +268,7 @@ Module Module1
 
         ' Assembly name - ten assembly
         myInfo += "Program : Draretro Hán Nôm Complex" + ControlChars.Lf
-        myInfo += "Main program file : " + Application.ExecutablePath _
-        & "\HSNOM.exe" + ControlChars.Lf
+        myInfo += "Main program file : " + Application.ExecutablePath + ControlChars.Lf
         ' Executable file folder - thu muc chua file
         Dim myStartComp As String = Application.ExecutablePath
         ' Command line parameters - cac tham so dong lenh
@@ -339,8 +338,11 @@ Module Module1
         sKq = ""
         vUni = ""
         chuoi = chuoi.Trim
-        Dim m As Integer = AscW(Vchuoi.ToCharArray()(0))
+        Dim m As Integer = If(chuoi = "", 0, AscW(chuoi.Chars(0)))
         If m < 256 AndAlso m > 159 AndAlso chuoi.Length > 1 Then
+            ' The two bytes of the Big5 character as hex, after the "/" that ends the entry before
+            ' it: the decimal Unicode code follows them in Big5UniIndex.
+            vUni = "/" & m.ToString("X2") & AscW(chuoi.Chars(1)).ToString("X2")
             rc = (Big5UniIndex.IndexOf(vUni) + 1)
             If rc > 0 Then
                 vBig5 = Big5UniIndex.Substring(rc + 5 - 1, 5)
@@ -396,7 +398,8 @@ Module Module1
                     vchuma = ""
                 End If
                 n = 0
-                n = ChuoiPhienAm.IndexOf(vchuma + ":")
+                ' A character missing from the Big5 index has no reading.
+                If vchuma <> "" Then n = ChuoiPhienAm.IndexOf(vchuma + ":")
                 If n > 0 Then
                     ' Takes the 30 characters after "code:" and keeps only the text before the
                     ' first "\" or "/", which is the first reading listed. If fewer than 30
@@ -412,7 +415,7 @@ Module Module1
             If k = 12290 Then vchuma = " "
             If k = 8221 Or k = 8220 Or k = 12290 Then vchuma = vbCrLf
             If k = 65311 Then vchuma = "?"
-            If k = 65312 Then vchuma = ","
+            If k = 65292 Then vchuma = ","
             If k = 100000 Then vchuma = vbCrLf
             ' Characters at or below 255 pass through unchanged. Every piece is followed by a
             ' space, and the replacements below collapse those spaces.
