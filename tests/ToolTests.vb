@@ -4,6 +4,7 @@ Imports HanNomVietDict
 
 ''' <summary>J6-J11: the tools the main window's menu opens.</summary>
 Public Class ToolTests
+    Private Shared ReadOnly ChuNom As String = ChrW(&HD846) & ChrW(&HDE38)
 
     <Fact>
     Public Sub J6_UpdateWarnsRefusesAnExistingCodeAndSavesANewOne()
@@ -79,14 +80,23 @@ Public Class ToolTests
                    Ui.OpenMain().mnuClickSee.PerformClick()
                    Dim c As ClickServer = ClickServer.DefInstance
                    Assert.True(c.Visible)
+                   ' The page goes to a browser with no document yet, which keeps no copy here.
                    c.Text1.Text = "xem: 汉字 nhé"
-                   ' The page goes to the Windows browser engine, which has no document here.
-                   Assert.Throws(Of NullReferenceException)(Sub() c.BatChu3())
+                   c.BatChu3()
                    Assert.Equal("汉", c.RichTextBox1.Text)
                    Dim lookup As MethodInfo = GetType(ClickServer).GetMethod("GetNghiaByDictType", BindingFlags.NonPublic Or BindingFlags.Instance)
                    Dim dt As DataTable = CType(lookup.Invoke(c, {0, "U+6C49"}), DataTable)
                    Assert.Equal("U+6F22", dt.Rows(0)("maso"))
                    Assert.Contains("Sông Hán.", frmDict.parserHTML("汉", dt.Rows(0)("Nghia").ToString & "<hr>"))
+                   ' A character beyond U+FFFF is looked up whole, and text with no Han character not
+                   ' at all.
+                   c.Text1.Text = "xem " & ChuNom
+                   c.BatChu3()
+                   Assert.Equal(ChuNom, c.RichTextBox1.Text)
+                   c.Text1.Text = "abc."
+                   c.BatChu3()
+                   Assert.Equal(ChuNom, c.RichTextBox1.Text)
+                   Assert.Empty(Ui.Messages)
                End Sub)
     End Sub
 
