@@ -24,7 +24,8 @@ Public Class ToolTests
                    save.PerformClick()
                    save.PerformClick()
                    Assert.Equal({"Nhập đủ thông tin trước khi lưu!", "Mã số đã tồn tại!", "Cập nhật thành công!", "Mã số đã tồn tại!"}, Ui.Messages)
-                   ' The new record is in the Cangjie index and among the characters of its reading.
+                   ' The new record is in the Cangjie index and among the characters of its reading, with
+                   ' its meaning.
                    f.cmbType.SelectedIndex = 0
                    f.txtWord.Text = "w"
                    Assert.Equal({"wks-U+7537"}, f.lsbWord.Items.Cast(Of String))
@@ -32,6 +33,8 @@ Public Class ToolTests
                    f.txtWord.Text = "nam"
                    f.lsbWord.SelectedIndex = 0
                    Assert.Equal({"南", "喃", "男"}, f.lsbWordSame.Items.Cast(Of String))
+                   f.lsbWordSame.SelectedIndex = 2
+                   Assert.Contains("Con trai.", f.strHTMLValue)
                End Sub)
     End Sub
 
@@ -64,14 +67,27 @@ Public Class ToolTests
             File.WriteAllText(Path.Combine(rec, n), "")
         Next
         File.WriteAllText("D:\My Documents\DebugGhiAmHN\Temp\d.wav", "")
+        ' A recording of 69941 bytes of sound between 100 bytes of silence on each side, and the
+        ' template that the processed copy is made in.
+        Dim wav As New List(Of Byte)(New Byte(43) {})
+        wav.AddRange(Enumerable.Repeat(CByte(128), 100).Concat(Enumerable.Repeat(CByte(200), 69941)).Concat(Enumerable.Repeat(CByte(128), 100)))
+        File.WriteAllBytes(rec & "\f.wav", wav.ToArray())
+        File.WriteAllBytes(rec & "\_mi1.wav", New Byte(99) {})
+        File.Delete("D:\My Documents\DebugGhiAmHN\Temp\f.wav")
         Ui.Run(Sub()
                    Ui.OpenMain().mnuSoundCut.PerformClick()
                    Dim s As SoundCutTool = Ui.OpenForm(Of SoundCutTool)()
                    Assert.Equal({"a.wav", "b.wav", "c.wav", "d.wav", "e.wav"}, Ui.Find(Of ListBox)(s, "fileListBox1").Items.Cast(Of String))
                    Ui.Find(Of Button)(s, "button1").PerformClick()
+                   GetType(SoundCutTool).GetMethod("XuLyFileSound", BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(s, {"f.wav"})
                End Sub)
         Assert.Equal({"c", "e"}, File.ReadAllLines(rec & "\ghichu.txt"))
         Assert.Equal({"XONG"}, Ui.Messages)
+        ' The copy keeps 60 bytes before the sound: 70000 bytes, the size its header gives.
+        Dim cut As Byte() = File.ReadAllBytes("D:\My Documents\DebugGhiAmHN\Temp\f.wav")
+        Assert.Equal(44 + 70000, cut.Length)
+        Assert.Equal({CByte(&H70), CByte(&H11), CByte(1), CByte(0)}, cut.Skip(40).Take(4))
+        Assert.Equal({CByte(128), CByte(200), CByte(200)}, {cut(44 + 59), cut(44 + 60), cut(44 + 69999)})
     End Sub
 
     <Fact>

@@ -90,6 +90,10 @@ Partial Public Class GetFontImage
     Private Shared Function SelectObject(hdc As IntPtr, hgdiobj As IntPtr) As IntPtr
     End Function
 
+    <DllImport("gdi32.dll", EntryPoint:="DeleteObject")> _
+    Private Shared Function DeleteObject(hObject As IntPtr) As Boolean
+    End Function
+
     Private Const conGGO_NATIVE As Integer = 2
 
     Private Const TT_PRIM_LINE As Integer = 1
@@ -121,8 +125,10 @@ Partial Public Class GetFontImage
 
                 Dim hdc As IntPtr = g.GetHdc()
                 ' GetGlyphOutline reads the font currently selected into the device context, so
-                ' this must run before both calls.
-                SelectObject(hdc, font.ToHfont())
+                ' this must run before both calls. The font handle is released and the old font put
+                ' back at the end.
+                Dim hFont As IntPtr = font.ToHfont()
+                Dim oldFont As IntPtr = SelectObject(hdc, hFont)
 
                 ' With a zero buffer size and a null pointer, GetGlyphOutline only returns the
                 ' byte count the outline needs, which sizes the allocation below.
@@ -135,7 +141,7 @@ Partial Public Class GetFontImage
                 Try
 
                     rv = GetGlyphOutline(hdc, CUInt(AscW(c)), conGGO_NATIVE, lpgm, CUInt(glyphSize), alloc, m)
-                    If rv <= 0 Then
+                    If rv = UInteger.MaxValue Then
                         Throw New Exception(("Could not retrieve glyph (GDI Error: 0x" & rv.ToString("X") & ")"))
                     End If
                     ' These are the marshaled sizes: 16 for the polygon header, 4 for a curve
@@ -150,21 +156,21 @@ Partial Public Class GetFontImage
 
 
                         Dim polyHeader As TTPOLYGONHEADER =
-      CType(PtrToStructure(New IntPtr(alloc.ToInt32() + offset), GetType(TTPOLYGONHEADER)), TTPOLYGONHEADER)
+      CType(PtrToStructure(New IntPtr(alloc.ToInt64() + offset), GetType(TTPOLYGONHEADER)), TTPOLYGONHEADER)
                         '// Starting point is a MOVE defined by fxStart
                         Dim polyEndOffset As Integer = offset + polyHeader.cb
                         offset += polygonHeaderSize
 
                         While offset < polyEndOffset
                             Dim curveHeader As TTPOLYCURVEHEADER =
-         CType(PtrToStructure(New IntPtr(alloc.ToInt32() + offset), GetType(TTPOLYCURVEHEADER)), TTPOLYCURVEHEADER)
+         CType(PtrToStructure(New IntPtr(alloc.ToInt64() + offset), GetType(TTPOLYCURVEHEADER)), TTPOLYCURVEHEADER)
                             offset += polyCurveHeaderSize
                             ' The cpfx points follow their curve header directly, and offset moves
                             ' past them before the next header is read.
                             Dim curvePoints(curveHeader.cpfx - 1) As POINTFX
                             For i As Integer = 0 To curveHeader.cpfx - 1
                                 curvePoints(i) =
-   CType(PtrToStructure(New IntPtr(alloc.ToInt32() + offset), GetType(POINTFX)), POINTFX)
+   CType(PtrToStructure(New IntPtr(alloc.ToInt64() + offset), GetType(POINTFX)), POINTFX)
                                 offset += pointSize
                             Next
                             ' Any type other than a line is read as a quadratic spline.
@@ -203,6 +209,8 @@ Partial Public Class GetFontImage
 
                     End While
 
+                    SelectObject(hdc, oldFont)
+                    DeleteObject(hFont)
                     g.ReleaseHdc(hdc)
                 Finally
                     FreeHGlobal(alloc)
@@ -215,8 +223,8 @@ Partial Public Class GetFontImage
         Dim fileName1a As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "temp.png")
         If pictureFontBox.Image IsNot Nothing Then 'Check if empty
             pictureFontBox.Image.Save(fileName1a, System.Drawing.Imaging.ImageFormat.Png)
+            textBox2.Text = ("Đã ghi ra file: " + fileName1a)
         End If
-        textBox2.Text = ("Đã ghi ra file: " + fileName1a)
 
     End Sub
 
@@ -244,7 +252,8 @@ Partial Public Class GetFontImage
         gr.Clear(Color.FromArgb(255, 255, 255)) 'Xoa nen
         ' Only the first UTF-16 code unit of the text is drawn.
         Dim shapeChar As Char() = {textBox1.Text(0)}
-        gr.DrawString(New String(shapeChar), myFont, New SolidBrush(Color.Black), shiftX, shiftY) 'Shift x ..y
+        gr.DrawString(New String(shapeChar), myFont, Brushes.Black, shiftX, shiftY) 'Shift x ..y
+        gr.Dispose()
         pictureFontBox.Image = pic
     End Sub
     Private Sub textBox1_TextChanged(sender As Object, e As EventArgs)
@@ -264,13 +273,12 @@ Partial Public Class GetFontImage
 
     Private Sub comboBox1_Click(sender As Object, e As EventArgs)
 
-        ' The dialog always opens at HueKhai 72. The ShowDialog result is not checked, so after
-        ' Cancel myFont is that 72-point font.
-        myFont = New Font("HueKhai", 72, FontStyle.Regular)
-
-        fontDialog1.Font = myFont
-        fontDialog1.ShowDialog()
-        myFont = fontDialog1.Font
+        ' The dialog always opens at HueKhai 72, and Cancel keeps the font chosen before.
+        fontDialog1.Font = New Font("HueKhai", 72, FontStyle.Regular)
+        If fontDialog1.ShowDialog() = DialogResult.OK Then
+            myFont.Dispose()
+            myFont = fontDialog1.Font
+        End If
         comboBox1.Text = myFont.Name
         displayImage()
     End Sub

@@ -56,6 +56,7 @@ Public Class SoundCutTool
         Next
         If (ncuoi - ndau) < 200 * 2 Then
             ghiChu &= sfile & ":! bị lỗi không có dữ liệu" & vbLf
+            File.AppendAllText(fileListBox1.Path + "\ghichu.txt", ghiChu)
             Exit Sub
         End If
         ' Keeps 60 bytes before the first sound so its onset is not clipped.
@@ -65,25 +66,28 @@ Public Class SoundCutTool
         Dim dodai As Integer = ncuoi - ndau   '' byte of data
         If dodai < 400 * 2 Then
             ghiChu &= sfile & ":? dữ liệu ngắn quá" & vbLf
+            File.AppendAllText(fileListBox1.Path + "\ghichu.txt", ghiChu)
             dodai = 800 * 2
         End If
         '' Ghi lai data con 2 byte cuoi 
-        fheader(43) = 0
-        fheader(42) = 0
-        Dim a255 As Integer = dodai \ 255
-        fheader(41) = a255
-        ' Splits the length as a255 * 255 + rest; 1000 gives byte 41 = 3, byte 40 = 235.
-        fheader(40) = dodai - 255 * a255
+        fheader(43) = dodai \ &H1000000
+        fheader(42) = (dodai \ &H10000) And &HFF
+        Dim a255 As Integer = dodai \ 256
+        fheader(41) = a255 And &HFF
+        ' The data size is little-endian in bytes 40 to 43; 1000 gives byte 41 = 3, byte 40 = 232.
+        fheader(40) = dodai - 256 * a255
         Dim fsound As FileStream = New FileStream("D:\My Documents\DebugGhiAmHN\Recordings\_mi1.wav", FileMode.Open)
-        fsound.Seek(56, SeekOrigin.Begin)
+        ' The output is the patched header and then the dodai bytes of sound.
+        fsound.Write(fheader, 0, 44)
+        fsound.SetLength(44 + dodai)
+        fsound.Seek(44, SeekOrigin.Begin)
         Dim i2 As Integer = ndau
-        ' The copy length comes from the template's size past offset 56, not from dodai.
-        While (i2 < ndau + fsound.Length - 56)
+        While (i2 < ndau + dodai)
             Try
                 fsound.WriteByte(fbody(i2))
                 i2 += 1
             Catch
-                Dim g As StreamWriter = New StreamWriter(fileListBox1.Path + "\ghichu.txt")
+                Dim g As StreamWriter = New StreamWriter(fileListBox1.Path + "\ghichu.txt", True)
                 g.WriteLine(sfile & ": bi loi")
                 g.Close()
                 fsound.Close()

@@ -18,9 +18,8 @@ Public Class frmUpdate
     End Sub
 
     Private Sub btnSave_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        ' The database file path is relative, so it resolves against the process's current
-        ' directory.
-        Dim strCnn As String = "Data Source=HSdict.dat;Version=3;New=False;Compress=True;"
+        ' The database is the HSdict.dat beside App.exe, whatever the current folder.
+        Dim strCnn As String = "Data Source=" & dicUtility.getPath("HSdict.dat") & ";Version=3;New=False;Compress=True;"
         _cnn = New SQLiteConnection(strCnn)
         _cnn.Open()
         businessDict.setConnection(_cnn)
@@ -41,6 +40,7 @@ Public Class frmUpdate
         If (ma_so.Equals("") OrElse nghia.Equals("")) Then
             MessageBox.Show("Nhập đủ thông tin trước khi lưu!")
             txtMaso.Focus()
+            _cnn.Close()
             Exit Sub
         End If
 
@@ -50,7 +50,7 @@ Public Class frmUpdate
         If (dtResult.Rows.Count > 0) Then
             MessageBox.Show("Mã số đã tồn tại!")
         Else
-            Dim num_rec As Integer = businessDict.AddOrUpdate(ma_so, bo_thu, cangjie, so_net, am_hanviet, am_nom, am_pinyin, am_qdong, chu_thich)
+            Dim num_rec As Integer = businessDict.AddOrUpdate(ma_so, bo_thu, cangjie, so_net, am_hanviet, am_nom, am_pinyin, am_qdong, chu_thich, nghia)
             ' A positive count means at least one row was written.
             If (num_rec > 0) Then
                 MessageBox.Show("Cập nhật thành công!")
@@ -58,6 +58,7 @@ Public Class frmUpdate
                 MessageBox.Show("Cập nhật không thành công!")
             End If
         End If
+        _cnn.Close()
 
     End Sub
 

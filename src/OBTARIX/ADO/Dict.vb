@@ -251,13 +251,15 @@ Friend Class Dict
 
     Public Function AddOrUpdate(ByVal maso As String, ByVal bothu As String, ByVal cangjie As String, _
                           ByVal sonet As String, ByVal amhanviet As String, ByVal amnom As String, _
-                          ByVal ampinyin As String, ByVal amqdong As String, ByVal chuthich As String) As Integer
+                          ByVal ampinyin As String, ByVal amqdong As String, ByVal chuthich As String, _
+                          ByVal nghia As String) As Integer
+        Dim cmd As SQLiteCommand = Nothing
         Try
             ' The ? placeholders are bound in the order the parameters are added, so that order
-            ' must follow the column list. Only an INSERT is issued; it returns the number of rows
+            ' must follow the column list. Only INSERTs are issued; they return the number of rows
             ' written.
             Dim sql As String = "INSERT into chimuc(maso,bothu, cangjie, sonet,amhanviet,amnom,ampinyin,amqdong,chuthich) values(?,?,?, ?,?, ?,?, ?,?)"
-            Dim cmd As New SQLiteCommand(sql, Conn)
+            cmd = New SQLiteCommand(sql, Conn)
             cmd.Connection = Conn
             cmd.CommandText = sql
             Dim para As New SQLiteParameter("@maso", DbType.String)
@@ -300,10 +302,17 @@ Friend Class Dict
             cmd.Parameters.Add(para)
 
             Dim sokq As Integer = cmd.ExecuteNonQuery()
+            ' The meaning goes to the Hán Việt dictionary under the same code.
+            cmd.CommandText = "INSERT into hs_TDHanViet(maso, Nghia) values(@maso, @nghia)"
+            cmd.Parameters.Clear()
+            cmd.Parameters.AddWithValue("@maso", maso)
+            cmd.Parameters.AddWithValue("@nghia", nghia)
+            sokq += cmd.ExecuteNonQuery()
             Return sokq
         Catch ex As Exception
             Throw ex
-
+        Finally
+            If cmd IsNot Nothing Then cmd.Dispose()
         End Try
     End Function
     ''' <summary>
