@@ -63,6 +63,21 @@ Public Class BusinessTests
     End Sub
 
     <Fact>
+    Public Sub J14_VietnameseAndBig5ConversionsConvertTheirWholeInput()
+        Module1.DocBien(0)
+        Assert.Equal("ddi", Module1.VNIcode_Telex("d-i"))
+        Assert.Equal("đi", Module1.VNI_UNICODE("ñi"))
+        Assert.Equal("osa", Module1.DoiDau("oas"))
+        ' Big5 A440 is U+4E00 (19968) and A442 U+4E59 (20057); U+4E01 is not in the index.
+        Module1.Big5UniIndex = "/A44019968/A44220057/"
+        HanNomVietDict.Module1.Big5UniIndex = Module1.Big5UniIndex
+        HanNomVietDict.Module1.ChuoiPhienAm = "/A440:nhất\nhứt" & Space(30)
+        Assert.Equal("乙", Module1.DoiBig5Uni(ChrW(&HA4) & "B"))
+        Assert.Equal("乙", HanNomVietDict.Module1.DoiBig5Uni(ChrW(&HA4) & "B"))
+        Assert.Equal("nhất ", HanNomVietDict.Module1.PhienAm("一丁"))
+    End Sub
+
+    <Fact>
     Public Sub J14_UtilityCutsLinesJoinsPathsAndJumpsInLists()
         Assert.Equal("30", dicUtility.getSubLine("30 口", " "))
         Assert.Throws(Of ArgumentOutOfRangeException)(Function() dicUtility.getSubLine("30", " "))

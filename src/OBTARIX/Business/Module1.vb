@@ -44,7 +44,7 @@ Friend NotInheritable Class Module1
     Private Const HELP_CONTEXT As Short = 1, HELP_QUIT As Short = 2
     Public Const HELP_CONTENTS As Integer = 3
     Public Const EM_GETSELTEXT As Short = &H43E, WM_CLOSE As Short = &H10, WM_SETHOTKEY As Short = &H32, HH_KEYWORD_LOOKUP As Short = &HD
-    Public Declare Function SetWindowPos Lib "user32" (ByVal hwnd As Long, ByVal hWndInsertAfter As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As Integer
+    Public Declare Function SetWindowPos Lib "user32" (ByVal hwnd As IntPtr, ByVal hWndInsertAfter As Integer, ByVal X As Integer, ByVal Y As Integer, ByVal cx As Integer, ByVal cy As Integer, ByVal wFlags As Integer) As Integer
     Public Declare Function GetWindow Lib "user32" (ByVal hwnd As Long, ByVal wFlag As Long) As Long
     <System.Runtime.InteropServices.DllImportAttribute("KERNEL32.DLL", SetLastError:=True, CallingConvention:=System.Runtime.InteropServices.CallingConvention.StdCall)> _
     Friend Shared Function SetProcessWorkingSetSize(ByVal pProcess As IntPtr, ByVal dwMinimumWorkingSetSize As Integer, ByVal dwMaximumWorkingSetSize As Integer) As Boolean
@@ -52,7 +52,7 @@ Friend NotInheritable Class Module1
     <System.Runtime.InteropServices.DllImportAttribute("KERNEL32.DLL", SetLastError:=True, CallingConvention:=System.Runtime.InteropServices.CallingConvention.StdCall)> _
     Friend Shared Function GetCurrentProcess() As IntPtr
     End Function
-    Public Declare Function ShowWindow Lib "user32" (ByVal hwnd As Long, ByVal nCmdShow As Long) As Integer
+    Public Declare Function ShowWindow Lib "user32" (ByVal hwnd As IntPtr, ByVal nCmdShow As Integer) As Integer
     Public Declare Function PostMessage Lib "user32" Alias "PostMessageA" (ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     Public Declare Function PostMessageW Lib "user32" (ByVal hwnd As Integer, ByVal wMsg As Integer, ByVal wParam As Integer, ByVal lParam As Integer) As Integer
     Public Declare Function CaptureUpDown Lib "fzdll.dll" (ByVal nCode As Long) As Integer
@@ -154,7 +154,7 @@ Friend NotInheritable Class Module1
                 ' In a vowel pair ending in a, the tone goes on the first vowel, except after the
                 ' initials qu and gi. There the u or i belongs to the consonant, so the tone stays
                 ' on the a. For example, "hoaf" becomes "hofa" but "quas" stays "quas".
-                If InStr(1, "iouwIOUW", DUMY) > 0 AndAlso InStr(1, "Qu/qu/Gi/gi", chuoi.Substring(0, 2)) = 0 Then chuoi = chuoi & DauX & cuoi Else chuoi = chuoi & cuoi & DauX
+                If InStr(1, "iouwIOUW", DUMY) > 0 AndAlso (chuoi.Length < 2 OrElse InStr(1, "Qu/qu/Gi/gi", chuoi.Substring(0, 2)) = 0) Then chuoi = chuoi & DauX & cuoi Else chuoi = chuoi & cuoi & DauX
             End If
             If InStr(1, "eE", cuoi) > 0 Then
                 chuoi = chuoi.Substring(0, chuoi.Length - 1)
@@ -213,9 +213,9 @@ Friend NotInheritable Class Module1
         chuoiVWX = chuoiVWX & "äú äö äø äù äü ä oï oì oí oî oü åï åì åí åî åü å uï uì uí uî uû æï æì æí æî æû æ æï æì æí æî æû æ yï yì yí yî yñ "
         chuoiVWX = chuoiVWX & "Â ÀÕ ÀÒ ÀÓ ÀÔ ÀÛ À ÁÚ ÁÖ ÁØ ÁÙ ÁÛ Á AÏ AÌ AÍ AÎ AÛ ÃÚ ÃÖ ÃØ ÃÙ ÃÛ Ã EÏ EÌ EÍ EÎ EÛ Ê Ç È É Ë ÄÚ ÄÖ ÄØ ÄÙ ÄÜ Ä OÏ OÌ OÍ OÎ OÜ ÅÏ ÅÌ ÅÍ ÅÎ ÅÜ Å UÏ UÌ UÍ UÎ UÛ ÆÏ ÆÌ ÆÍ ÆÎ ÆÛ Æ ÆÏ ÆÌ ÆÍ ÆÎ ÆÛ Æ YÏ YÌ YÍ YÎ YÑ "
 
-        chuoiTCVN = "® ¾ » ¼ ¾ Æ ¨ Ê Ç È É Ë © ¸ µ ¶ • ¹ Õ Ò Ó Ô Ö ª Ð Ì Î Ï Ñ Ý × Ø Ü Þ "
+        chuoiTCVN = "® ¾ » ¼ ½ Æ ¨ Ê Ç È É Ë © ¸ µ ¶ • ¹ Õ Ò Ó Ô Ö ª Ð Ì Î Ï Ñ Ý × Ø Ü Þ "
         chuoiTCVN = chuoiTCVN & "è å æ ç é « ã ß á â ä í ê ë ì î ¬ ó ï ñ ò ô ø õ ö ÷ ù ¬ ø õ ö ÷ ù ¬ ý ú û ü þ "
-        chuoiTCVN = chuoiTCVN & "§ ¾ » ¼ ½ Æ ¡ Ê Ç È É Ë ¢ ¸ µ ¶ • ¹ Õ Ò Ó Ô Ö £ Ð Ì Î Ï Ñ Ý × Ø Ý Þ "
+        chuoiTCVN = chuoiTCVN & "§ ¾ » ¼ ½ Æ ¡ Ê Ç È É Ë ¢ ¸ µ ¶ • ¹ Õ Ò Ó Ô Ö £ Ð Ì Î Ï Ñ Ý × Ø Ü Þ "
         chuoiTCVN = chuoiTCVN & "è å æ ç é ¤ ã ß á â ä í ê ë ì î ¥ ó ï ñ ò ô ø õ ö ÷ ù ¦ ø õ ö ÷ ù ¦ ý ú û ü þ "
 
         chuoiVNI = "ñ aé aè aú aü aë aê aá aà aå aã aä aâ aù aø aû aõ aï eá eà eå eã eä eâ eù eø eû eõ eï í ì æ ó ò oá oà oå oã oä oâ où oø oû oõ oï ôù ôø ôû ôõ ôï ô uù uø uû uõ uï öù öø öû öõ öï ö öù öø öû öõ öï ö yù yø yû yõ î Ñ AÉ AÈ AÚ AÜ AË AÊ AÁ AÀ AÅ AÃ AÄ AÂ AÙ AØ AÛ AÕ AÏ EÁ EÀ EÅ EÃ EÄ EÂ EÙ EØ EÛ EÕ EÏ Í Ì Æ Ó Ò OÁ OÀ OÅ OÃ OÄ OÂ OÙ OØ OÛ OÕ OÏ ÔÙ ÔØ ÔÛ ÔÕ ÔÏ Ô UÙ UØ UÛ UÕ UÏ ÖÙ ÖØ ÖÛ ÖÕ ÖÏ Ö ÖÙ ÖØ ÖÛ ÖÕ ÖÏ Ö YÙ YØ YÛ YÕ Î "
@@ -224,7 +224,7 @@ Friend NotInheritable Class Module1
         chuoiUNI = chuoiUNI & "Đ Ắ Ằ Ẳ Ẵ Ặ Ă Ấ Ầ Ẩ Ẫ Ậ Â Á À Ả Ã Ạ Ế Ề Ể Ễ Ệ Ê É È Ẻ Ẽ Ẹ Í Ì Ỉ Ĩ Ị Ố Ồ Ổ Ỗ Ộ Ô Ó Ò Ỏ Õ Ọ Ớ Ờ Ở Ỡ Ợ Ơ Ú Ù Ủ Ũ Ụ Ứ Ừ Ử Ữ Ự Ư Ứ Ừ Ử Ữ Ự Ư Ý Ỳ Ỷ Ỹ Ỵ "
         chuoiVNI1 = "d- a81 a82 a83 a84 a85 a8 a61 a62 a63 a64 a65 a6 a1 a2 a3 a4 a5 e61 e62 e63 e64 e65 e6 e1 e2 e3 e4 e5 i1 i2 i3 i4 i5 "
         chuoiVNI1 = chuoiVNI1 & "o61 o62 o63 o64 o65 o6 o1 o2 o3 o4 o5 o71 o72 o73 o74 o75 o7 u1 u2 u3 u4 u5 u71 u72 u73 u74 u75 u7 u71 u72 u73 u74 u75 u7 y1 y2 y3 y4 y5 "
-        chuoiVNI1 = chuoiVNI1 & "D- A81 A82 A83 A84 A85 A8 A61 A62 A63 A64 A68 A6 A1 A2 A3 A4 A5 E61 E62 E63 E64 E65 E6 E1 E2 E3 E4 E5 I1 I2 I3 I4 I5 O61 O62 O63 O64 O65 O6 O1 O2 O3 O4 O5 O71 O72 O73 O74 O75 O7 U1 U2 U3 U4 U5 U71 U72 U73 U74 U75 U7 U71 U72 U73 U74 U75 U7 Y1 Y2 Y3 Y4 Y5 "
+        chuoiVNI1 = chuoiVNI1 & "D- A81 A82 A83 A84 A85 A8 A61 A62 A63 A64 A65 A6 A1 A2 A3 A4 A5 E61 E62 E63 E64 E65 E6 E1 E2 E3 E4 E5 I1 I2 I3 I4 I5 O61 O62 O63 O64 O65 O6 O1 O2 O3 O4 O5 O71 O72 O73 O74 O75 O7 U1 U2 U3 U4 U5 U71 U72 U73 U74 U75 U7 U71 U72 U73 U74 U75 U7 Y1 Y2 Y3 Y4 Y5 "
         ' SoInDex picks the output scheme: 0 for Unicode, 1 for VWX, 2 for TCVN, 3 for VNI. Any
         ' other value falls back to VWX.
         Select Case SoInDex
@@ -299,9 +299,10 @@ Friend NotInheritable Class Module1
 
         Dim sVNITable As String() = chuoiVNI1.Split(" ".ToCharArray()(0))
 
-        For i = 0 To sVNITable.Length - 1
+        ' The last entry is the empty one after the table's final space, and is skipped.
+        For i = 0 To sVNITable.Length - 2
             iPos = sVNI.IndexOf(sVNITable(i))
-            If iPos > 0 Then
+            If iPos >= 0 Then
                 sVNI = sVNI.Replace(sVNITable(i), Vchu1(i))
             End If
         Next
@@ -325,9 +326,10 @@ Friend NotInheritable Class Module1
         ChuoiVNI_UNI = ""
         For Each ss As String In sVNI.Split(" "c)
             s = ss
-            For i = 0 To VNIcode.Length - 1
-                iPos = sVNI.IndexOf(VNIcode(i))
-                If iPos > 0 Then
+            ' Each word is searched for every letter but the empty entry at the tables' end.
+            For i = 0 To VNIcode.Length - 2
+                iPos = s.IndexOf(VNIcode(i))
+                If iPos >= 0 Then
                     s = s.Replace(VNIcode(i), UNIcode(i))
                 End If
             Next
@@ -473,7 +475,7 @@ Friend NotInheritable Class Module1
 
         s &= "Program : Draretro Hán Nôm Complex" & vbLf
 
-        s &= "Main program file : " & Application.ExecutablePath & "\HSNOM.exe" & vbLf
+        s &= "Main program file : " & Application.ExecutablePath & vbLf
         ' Show the command line (the same value used to launch the app)
         s &= "Command line : " & System.Environment.CommandLine & vbLf
 
@@ -523,13 +525,16 @@ Friend NotInheritable Class Module1
     End Sub
 
     ''' <summary>
-    ''' Returns an empty string unless the first character of Vchuoi has a code between 160 and 255
-    ''' and the trimmed chuoi is longer than one character. Vchuoi must not be empty.
+    ''' Returns an empty string unless the first character of the trimmed chuoi has a code between
+    ''' 160 and 255 and chuoi is longer than one character.
     ''' </summary>
     Public Shared Function DoiBig5Uni(ByVal chuoi As String) As String
         Dim DUMY As String = "", charCode As Integer, maUni As String = ""
-        chuoi = chuoi.Trim : charCode = AscW(Vchuoi.ToCharArray()(0))
+        chuoi = chuoi.Trim : charCode = If(chuoi = "", 0, AscW(chuoi.Chars(0)))
         If charCode < 256 AndAlso charCode > 159 AndAlso chuoi.Length > 1 Then
+            ' The two bytes of the Big5 character as hex, after the "/" that ends the entry before
+            ' it: the decimal Unicode code follows them in Big5UniIndex.
+            DUMY = "/" & charCode.ToString("X2") & AscW(chuoi.Chars(1)).ToString("X2")
             rc = Big5UniIndex.IndexOf(DUMY) + 1
             If rc > 0 Then
                 maUni = ChrW(Integer.Parse(Big5UniIndex.Substring((rc + 5) - 1, 5)))

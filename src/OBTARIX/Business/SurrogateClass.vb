@@ -9,7 +9,7 @@ Namespace OBTARIX.Business
     '+)SurrogateToHexaMany(surroString As String) As String
     Public Class SurrogateClass
         ''' <summary>
-        ''' Parses hex and returns one UTF-16 char for codes below FFFF, otherwise a surrogate pair.
+        ''' Parses hex and returns one UTF-16 char for codes up to FFFF, otherwise a surrogate pair.
         ''' If the text is not valid hex, the Catch swallows the error and the result is an empty
         ''' string.
         ''' </summary>
@@ -20,7 +20,7 @@ Namespace OBTARIX.Business
             Try
                 Dim unicodeDec As Integer = Integer.Parse(hexString, Globalization.NumberStyles.HexNumber)
 
-                If unicodeDec < &HFFFF Then
+                If unicodeDec <= &HFFFF Then
                     tmpGetStr += ChrW(unicodeDec)
                     Return tmpGetStr
                 End If
@@ -80,7 +80,8 @@ Namespace OBTARIX.Business
 
                 For i As Integer = 0 To arr.Length - 1
                     ' A high surrogate takes the next char as its low half, and i += 1 skips that
-                    ' char. Only BMP codes get a trailing space. A high surrogate in the last
+                    ' char. Only BMP codes get a trailing space, after at least four digits, so
+                    ' each code fills five characters. A high surrogate in the last
                     ' position throws, and the message box shows with the partial result.
                     If (AscW(arr(i)) >= &HD800) AndAlso (AscW(arr(i)) < &HDC00) Then
                         Dim H As Integer = AscW(arr(i))
@@ -88,7 +89,7 @@ Namespace OBTARIX.Business
                         resualt += (Me.SuroToUni(H, L)).ToString("X")
                         i += 1
                     Else
-                        resualt += AscW(arr(i)).ToString("X") & " "
+                        resualt += AscW(arr(i)).ToString("X4") & " "
                     End If
                 Next
             Catch

@@ -29,7 +29,7 @@ Namespace OBTARIX.Business
             ' Only an exact match scrolls the list, and the selection stays unchanged.
             Dim pos As Integer = lb.Items.IndexOf(strTu)
             If (pos > -1) Then
-                If (lb.TopIndex <> lb.SelectedIndex) Then
+                If (lb.TopIndex <> pos) Then
                     lb.TopIndex = pos
                 End If
             End If
