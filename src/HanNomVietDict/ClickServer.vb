@@ -60,12 +60,12 @@ Partial Public Class ClickServer
         Dim KeyCode As Integer = eventArgs.KeyData \ &H10000
         MessageBox.Show("???")
         If KeyValue = 813 Then 'Shift+F2 Wrong
-            Dim str_Renamed As String = GetString()
+            Dim chuoi As String = GetString()
             If BeginPos() > 0 Then
-                str_Renamed = str_Renamed.Substring(BeginPos)
+                chuoi = chuoi.Substring(BeginPos)
             End If
             Me.Text = "Hue ClickSee Server"
-            conv_utf8_uni(str_Renamed)
+            conv_utf8_uni(chuoi)
             Text1.Text = Me.Text
             Me.Text = "Hue ClickSee Server"
             BatChu3()
@@ -74,13 +74,13 @@ Partial Public Class ClickServer
     End Sub
     ' ket thuc ban phim tat
 
-    Private Function ChinhTac(ByVal str_Renamed As String) As String 'tuong duong voi ham ChuanHoaTu
+    Private Function ChinhTac(ByVal chuoi As String) As String 'tuong duong voi ham ChuanHoaTu
         Dim i As Short
         Dim ch, prech As Char
         Dim ketqua As String = ""
         prech = " "c
-        For i = 0 To str_Renamed.Length - 1
-            ch = str_Renamed.Chars(i)
+        For i = 0 To chuoi.Length - 1
+            ch = chuoi.Chars(i)
             If prech > "`"c And ch < "a"c Then
                 Exit For
             End If
@@ -152,14 +152,14 @@ Partial Public Class ClickServer
         strHTMLValue = frmDict.parserHTML(strTmpValue, strHTMLValue)
 
         If strHTMLValue = "" Then
-            dislayHTMLData(wb, "<span style='font-family:Arial;color:#336699; font-size:10'>Dữ liệu chưa được cập nhật</span>")
+            displayHTMLData(wb, "<span style='font-family:Arial;color:#336699; font-size:10'>Dữ liệu chưa được cập nhật</span>")
             Exit Sub
         End If
 
-        dislayHTMLData(wb, strHTMLValue)
+        displayHTMLData(wb, strHTMLValue)
     End Sub
     ' truyen vao cac tham so trong, ngoai, giao dien
-    Private Sub dislayHTMLData(ByVal wb As WebBrowser, ByVal mean As String)
+    Private Sub displayHTMLData(ByVal wb As WebBrowser, ByVal mean As String)
         wb.AllowNavigation = False ' No navigate to another page.
 
         ' Display the window and add
@@ -219,7 +219,7 @@ Partial Public Class ClickServer
         SendMessage(Me.Handle.ToInt32(), WM_NCLBUTTONDOWN, 2, 0)
     End Sub
 
-    Private Sub toolStripButton2_Click_1(ByVal sender As Object, ByVal e As System.EventArgs) Handles toolStripButton2.Click
+    Private Sub toolStripButton2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles toolStripButton2.Click
         ' The form is hidden, not closed, so DefInstance keeps returning this same form.
         Me.Visible = False
     End Sub

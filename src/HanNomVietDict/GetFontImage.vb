@@ -220,10 +220,10 @@ Partial Public Class GetFontImage
     End Sub
     Private Sub button1_Click(sender As Object, e As EventArgs)
         ' Each save overwrites the same temp.png.
-        Dim fileName1a As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "temp.png")
+        Dim fileName As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "temp.png")
         If pictureFontBox.Image IsNot Nothing Then 'Check if empty
-            pictureFontBox.Image.Save(fileName1a, System.Drawing.Imaging.ImageFormat.Png)
-            textBox2.Text = ("Đã ghi ra file: " + fileName1a)
+            pictureFontBox.Image.Save(fileName, System.Drawing.Imaging.ImageFormat.Png)
+            textBox2.Text = ("Đã ghi ra file: " + fileName)
         End If
 
     End Sub

@@ -72,10 +72,10 @@ Public Class SoundCutTool
         '' Ghi lai data con 2 byte cuoi 
         fheader(43) = dodai \ &H1000000
         fheader(42) = (dodai \ &H10000) And &HFF
-        Dim a255 As Integer = dodai \ 256
-        fheader(41) = a255 And &HFF
+        Dim so256 As Integer = dodai \ 256
+        fheader(41) = so256 And &HFF
         ' The data size is little-endian in bytes 40 to 43; 1000 gives byte 41 = 3, byte 40 = 232.
-        fheader(40) = dodai - 256 * a255
+        fheader(40) = dodai - 256 * so256
         Dim fsound As FileStream = New FileStream("D:\My Documents\DebugGhiAmHN\Recordings\_mi1.wav", FileMode.Open)
         ' The output is the patched header and then the dodai bytes of sound.
         fsound.Write(fheader, 0, 44)

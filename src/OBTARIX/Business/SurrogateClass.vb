@@ -45,17 +45,17 @@ Namespace OBTARIX.Business
 
         End Function
         Public Function HexToSurrogateMany(ByVal hexString As String) As String
-            Dim resualt As String = ""
+            Dim result As String = ""
             ' Reads the input as fixed 5-character slots and ignores a shorter tail. For example,
             ' "2A6D64E00 " gives "2A6D6" and "4E00 ", which Trim turns into "4E00".
             Dim len As Integer = hexString.Length \ 5
 
             For i As Integer = 0 To len - 1
                 Dim str As String = hexString.Substring(i * 5, 5).Trim
-                resualt += Me.HexToSurrogate(str)
+                result += Me.HexToSurrogate(str)
             Next
 
-            Return resualt
+            Return result
         End Function
         ''' <summary>
         ''' Reverses the split in HexToSurrogate. For example, D840 and DC00 give 40*400 + 0 + 10000
@@ -75,7 +75,7 @@ Namespace OBTARIX.Business
         End Function
         Public Function SurrogateToHexaMany(ByVal surroString As String) As String
             Dim arr As Char() = surroString.ToCharArray
-            Dim resualt As String = ""
+            Dim result As String = ""
             Try
 
                 For i As Integer = 0 To arr.Length - 1
@@ -86,17 +86,17 @@ Namespace OBTARIX.Business
                     If (AscW(arr(i)) >= &HD800) AndAlso (AscW(arr(i)) < &HDC00) Then
                         Dim H As Integer = AscW(arr(i))
                         Dim L As Integer = AscW(arr(i + 1))
-                        resualt += (Me.SuroToUni(H, L)).ToString("X")
+                        result += (Me.SuroToUni(H, L)).ToString("X")
                         i += 1
                     Else
-                        resualt += AscW(arr(i)).ToString("X4") & " "
+                        result += AscW(arr(i)).ToString("X4") & " "
                     End If
                 Next
             Catch
                 MessageBox.Show("Có thể sai định dạng chuỗi Hexa")
             End Try
 
-            Return resualt
+            Return result
         End Function
     End Class
 End Namespace
