@@ -57,7 +57,6 @@ Partial Public Class ClickServer
     End Sub
     Private Sub ClickServer_KeyDown(ByVal eventSender As System.Object, ByVal eventArgs As System.Windows.Forms.KeyEventArgs) Handles MyBase.KeyDown
         Dim KeyValue As Short = eventArgs.KeyValue
-        Dim KeyCode As Integer = eventArgs.KeyData \ &H10000
         MessageBox.Show("???")
         If KeyValue = 813 Then 'Shift+F2 Wrong
             Dim chuoi As String = GetString()
@@ -106,7 +105,7 @@ Partial Public Class ClickServer
         ' Surrogate units are above 10000, so they are kept.
         ch2 = " ! -[];',./~!@&*()_+{}|:<>?（）、 。《》：【】，"
         For i = 0 To s.Length - 1
-            ch1 = s.ToCharArray.GetValue(i)
+            ch1 = s.Chars(i)
             ' The first loop drops the text before the first non-separator, and the second cuts at
             ' the next separator.
             If AscW(ch1) > 10000 AndAlso ch2.IndexOf(ch1) < 0 Then
@@ -116,7 +115,7 @@ Partial Public Class ClickServer
         Next i
 
         For i = 0 To s.Length - 1
-            ch = CChar(s.ToCharArray.GetValue(i))
+            ch = s.Chars(i)
             If ch2.IndexOf(ch) >= 0 OrElse AscW(ch) < 10000 Then
                 s = s.Substring(0, i)
                 Exit For
@@ -145,10 +144,10 @@ Partial Public Class ClickServer
         Dim strHTMLValue As String = "" ' Html página.
         Dim strTmpValue As String = ""
         If data.Rows.Count > 0 Then
-            strHTMLValue = strHTMLValue & data.Rows(0)("Nghia").ToString & "<hr>"
+            strHTMLValue = data.Rows(0)("Nghia").ToString & "<hr>"
         End If
         'Hiển thị trong cửa sổ popup 
-        strTmpValue = strTmpValue & New OBTARIX.Business.SurrogateClass().HexToSurrogate(strWord.Substring(2))
+        strTmpValue = New OBTARIX.Business.SurrogateClass().HexToSurrogate(strWord.Substring(2))
         strHTMLValue = frmDict.parserHTML(strTmpValue, strHTMLValue)
 
         If strHTMLValue = "" Then
@@ -173,8 +172,6 @@ Partial Public Class ClickServer
             ' Navigation is asynchronous, so a browser with no document yet takes the page as its
             ' text.
             wb.DocumentText = mean
-        End If
-        If wb.Document <> Nothing Then
         End If
     End Sub
     ''' <summary>

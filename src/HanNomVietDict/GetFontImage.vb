@@ -251,8 +251,7 @@ Partial Public Class GetFontImage
         Dim gr As Graphics = Graphics.FromImage(pic)
         gr.Clear(Color.FromArgb(255, 255, 255)) 'Xoa nen
         ' Only the first UTF-16 code unit of the text is drawn.
-        Dim shapeChar As Char() = {textBox1.Text(0)}
-        gr.DrawString(New String(shapeChar), myFont, Brushes.Black, shiftX, shiftY) 'Shift x ..y
+        gr.DrawString(textBox1.Text(0), myFont, Brushes.Black, shiftX, shiftY) 'Shift x ..y
         gr.Dispose()
         pictureFontBox.Image = pic
     End Sub

@@ -209,7 +209,6 @@ Module Module1
     '== Fuction truyen thong
 
     Public Function ThuanMa(ByVal i As Integer) As String
-        Dim sKq As String
         Dim ch(1) As Char
         Dim i1, i2 As Integer
         ' For i = 200 this gives i1 = 3 + 50 = 53 and i2 = 200 - 192 + 50 = 58. For non-negative i
@@ -218,22 +217,19 @@ Module Module1
         i2 = i - 64 * (i1 - 50) + 50
         ch(0) = ChrW(i1)
         ch(1) = ChrW(i2)
-        sKq = New String(ch)
-        ThuanMa = sKq
+        ThuanMa = New String(ch)
     End Function
     ''' <summary>
     ''' Reverses ThuanMa only, for example 64 * 3 + 8 = 200. The string needs at least two
     ''' characters, otherwise indexing throws.
     ''' </summary>
     Public Function NghichMa(ByVal xchuoi As String) As Long
-        Dim i, i1, i2 As Integer
-        i1 = AscW(xchuoi.ToCharArray()(0)) - 50
-        i2 = AscW(xchuoi.ToCharArray()(1)) - 50
+        Dim i1, i2 As Integer
+        i1 = AscW(xchuoi(0)) - 50
+        i2 = AscW(xchuoi(1)) - 50
         NghichMa = 64 * i1 + i2
-        Return NghichMa
     End Function
     Public Function ThuanMaU(ByVal i As Integer) As String
-        Dim sKq As String
         Dim ch(1) As Char
         Dim i1, i2 As Integer
         ' Uses the same scheme as ThuanMa in base 96 with offset 34. For i = 200 the characters
@@ -242,18 +238,16 @@ Module Module1
         i2 = i - 96 * (i1 - 34) + 34
         ch(0) = ChrW(i1)
         ch(1) = ChrW(i2)
-        sKq = New String(ch)
-        ThuanMaU = sKq
+        ThuanMaU = New String(ch)
     End Function
     ''' <summary>
     ''' Reverses ThuanMaU, for example 96 * 2 + 8 = 200. The string needs at least two characters.
     ''' </summary>
     Public Function NghichMaU(ByVal xchuoi As String) As Integer
-        Dim i, i1, i2 As Integer
-        i1 = AscW(xchuoi.ToCharArray()(0)) - 34
-        i2 = AscW(xchuoi.ToCharArray()(1)) - 34
+        Dim i1, i2 As Integer
+        i1 = AscW(xchuoi(0)) - 34
+        i2 = AscW(xchuoi(1)) - 34
         NghichMaU = 96 * i1 + i2
-        Return NghichMaU
     End Function
 
     Public Function HienThi(ByVal chuoi As String) As String
@@ -269,8 +263,6 @@ Module Module1
         ' Assembly name - ten assembly
         myInfo += "Program : Draretro Hán Nôm Complex" + ControlChars.Lf
         myInfo += "Main program file : " + Application.ExecutablePath + ControlChars.Lf
-        ' Executable file folder - thu muc chua file
-        Dim myStartComp As String = Application.ExecutablePath
         ' Command line parameters - cac tham so dong lenh
         myInfo += "Command line : " + Environment.CommandLine + ControlChars.Lf
 
@@ -346,15 +338,13 @@ Module Module1
             rc = (Big5UniIndex.IndexOf(vUni) + 1)
             If rc > 0 Then
                 vBig5 = Big5UniIndex.Substring(rc + 5 - 1, 5)
-                sKq = Convert.ToString(ChrW(Integer.Parse(vBig5)))
+                sKq = ChrW(Integer.Parse(vBig5))
             End If
         End If
         Return sKq
     End Function
     Public Function DoiUniBig5(ByVal maUni As Integer) As String
         Dim vUni, vBig5 As String
-        Dim sKq As String
-        sKq = ""
         ' The trailing "/" ends the decimal code in Big5UniIndex. The Big5 characters sit
         ' immediately before it.
         vUni = maUni.ToString & "/"
@@ -368,8 +358,7 @@ Module Module1
             ' gives "4E00", so both outcomes come back as hex text.
             vBig5 = maUni.ToString("X")
         End If
-        sKq = vBig5
-        Return sKq
+        Return vBig5
     End Function
  
     Public Sub reCreateIndexFile(ByVal fileindex As String)
@@ -384,7 +373,7 @@ Module Module1
         ' m is a Short, so input longer than 32767 characters overflows the loop counter.
         For m = 0 To vBien.Length - 1
             vchuma = vBien.Substring(m, 1)
-            k = AscW(vchuma.ToCharArray()(0))  '' chuoi ky tu
+            k = AscW(vchuma(0))  '' chuoi ky tu
             If k > 255 Then
                 vchuma = k.ToString & "/"
                 n = Big5UniIndex.IndexOf(vchuma)

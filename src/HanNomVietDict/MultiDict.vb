@@ -28,17 +28,14 @@ Module Multidict
     ''' becomes "é". Empty input returns "".
     ''' </summary>
     Public Function DecodeUtf8(ByVal s_Input As String) As String
-        Dim s_Return As String
-
         Dim v_Bytes(s_Input.Length - 1) As Byte
 
         For i As Integer = 0 To s_Input.Length - 1
             ' A character above U+00FF cannot be a byte, so the input is returned unchanged.
             If s_Input(i) > ChrW(255) Then Return s_Input
-            v_Bytes(i) = CInt(AscW(s_Input(i)))
+            v_Bytes(i) = AscW(s_Input(i))
         Next
-        s_Return = System.Text.Encoding.UTF8.GetString(v_Bytes)
-        Return s_Return
+        Return System.Text.Encoding.UTF8.GetString(v_Bytes)
     End Function
 End Module
 End Namespace

@@ -260,8 +260,6 @@ Friend Class Dict
             ' written.
             Dim sql As String = "INSERT into chimuc(maso,bothu, cangjie, sonet,amhanviet,amnom,ampinyin,amqdong,chuthich) values(?,?,?, ?,?, ?,?, ?,?)"
             cmd = New SQLiteCommand(sql, Conn)
-            cmd.Connection = Conn
-            cmd.CommandText = sql
             Dim para As New SQLiteParameter("@maso", DbType.String)
             para.Value = maso
             cmd.Parameters.Add(para)

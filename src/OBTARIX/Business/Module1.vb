@@ -112,8 +112,8 @@ Friend NotInheritable Class Module1
     ''' </summary>
     Public Shared Function NghichMaU(ByVal xchuoi As String) As Integer
         Dim so1, so2 As Integer
-        so1 = AscW(xchuoi.ToCharArray()(0)) - 34
-        so2 = AscW(xchuoi.ToCharArray()(1)) - 34
+        so1 = AscW(xchuoi(0)) - 34
+        so2 = AscW(xchuoi(1)) - 34
         NghichMaU = 96 * so1 + so2
     End Function
     ''' <summary>
@@ -241,9 +241,9 @@ Friend NotInheritable Class Module1
         End Select
         ' Every table string ends in a space, so each split array ends with an empty entry. These
         ' empty entries sit at the same index in every array, so the tables stay aligned.
-        Vchu1 = chuoiTELEX.Split(" ".ToCharArray()(0))
-        Vchu2 = Dich.Split(" ".ToCharArray()(0))
-        Unima = chuoiUNI.Split(" ".ToCharArray()(0))
+        Vchu1 = chuoiTELEX.Split(" "c)
+        Vchu2 = Dich.Split(" "c)
+        Unima = chuoiUNI.Split(" "c)
     End Sub
 
     ''' <summary>
@@ -258,7 +258,7 @@ Friend NotInheritable Class Module1
             ' J is one-based (IndexOf + 1), so J - 1 is the zero-based start of the match. The
             ' trailing empty entry matches at 0 and is replaced by the empty entry of the other
             ' table, which leaves the string as it was.
-            J = 0 : J = ChuoiN.IndexOf(Vchu1(I1)) + 1
+            J = ChuoiN.IndexOf(Vchu1(I1)) + 1
             If J > 0 Then ChuoiN = ChuoiN.Substring(0, J - 1) & Vchu2(I1) & ChuoiN.Substring(J + Vchu1(I1).Length - 1)
         Next
         Return ChuoiN
@@ -272,7 +272,7 @@ Friend NotInheritable Class Module1
         Dim J As Int64
         Dim I1 As Integer
         For I1 = 0 To Vchu1.Length - 1
-            J = 0 : J = ChuoiN.IndexOf(Vchu1(I1)) + 1
+            J = ChuoiN.IndexOf(Vchu1(I1)) + 1
             If J > 0 Then ChuoiN = ChuoiN.Substring(0, J - 1) & Unima(I1) & ChuoiN.Substring(J + Vchu1(I1).Length - 1)
         Next
         Return ChuoiN
@@ -285,7 +285,7 @@ Friend NotInheritable Class Module1
         Dim J As Int64
         Dim I1 As Integer
         For I1 = 0 To Vchu1.Length - 1
-            J = 0 : J = ChuoiN.IndexOf(Vchu2(I1)) + 1
+            J = ChuoiN.IndexOf(Vchu2(I1)) + 1
             If J > 0 Then ChuoiN = ChuoiN.Substring(0, J - 1) & Vchu1(I1).ToLower & ChuoiN.Substring(J + Vchu2(I1).Length - 1)
         Next
         Return ChuoiN
@@ -297,7 +297,7 @@ Friend NotInheritable Class Module1
     Public Shared Function VNIcode_Telex(ByVal sVNI As String) As String
         Dim iPos As Integer, i As Integer
 
-        Dim sVNITable As String() = chuoiVNI1.Split(" ".ToCharArray()(0))
+        Dim sVNITable As String() = chuoiVNI1.Split(" "c)
 
         ' The last entry is the empty one after the table's final space, and is skipped.
         For i = 0 To sVNITable.Length - 2
@@ -349,15 +349,15 @@ Friend NotInheritable Class Module1
         Dim dau, phan As String
         dau = chuoi.Substring(0, 1)
         phan = chuoi.Substring(1)
-        rc = 0 : rc = phan.IndexOf("s") + 1
+        rc = phan.IndexOf("s") + 1
         If rc > 0 Then phan = phan.Substring(0, rc - 1) & phan.Substring(rc + 1 - 1) & "s"
-        rc = 0 : rc = phan.IndexOf("f") + 1
+        rc = phan.IndexOf("f") + 1
         If rc > 0 Then phan = phan.Substring(0, rc - 1) & phan.Substring(rc + 1 - 1) & "f"
-        rc = 0 : rc = phan.IndexOf("r") + 1
+        rc = phan.IndexOf("r") + 1
         If rc > 0 Then If chuoi.Substring(0, 2) <> "tr" Then phan = phan.Substring(0, rc - 1) & phan.Substring(rc + 1 - 1) & "r"
-        rc = 0 : rc = phan.IndexOf("x") + 1
+        rc = phan.IndexOf("x") + 1
         If rc > 0 Then phan = phan.Substring(0, rc - 1) & phan.Substring(rc + 1 - 1) & "x"
-        rc = 0 : rc = phan.IndexOf("j") + 1
+        rc = phan.IndexOf("j") + 1
         If rc > 0 Then phan = phan.Substring(0, rc - 1) & phan.Substring(rc + 1 - 1) & "j"
         DichDau = dau & phan
     End Function
@@ -377,7 +377,7 @@ Friend NotInheritable Class Module1
     Public Shared Function PhienMa(ByVal mabig5 As String) As String
         Dim ketqua As String
         ketqua = mabig5
-        rc = 0 : rc = ChuoiPhienAm.IndexOf(ketqua & ":") + 1
+        rc = ChuoiPhienAm.IndexOf(ketqua & ":") + 1
         If rc > 0 Then
             ' rc is one-based, so (rc + length + 1) - 1 is the zero-based position just past the
             ' colon. For example, with a match at 10 and a four-character code, reading starts at
@@ -549,15 +549,14 @@ Friend NotInheritable Class Module1
     ''' characters to the start makes Substring throw.
     ''' </summary>
     Public Shared Function DoiUniBig5(ByVal maUni As Integer) As String
-        Dim DUMY As String, ketqua As String = ""
+        Dim DUMY As String
         DUMY = maUni.ToString & "/"
         rc = Big5UniIndex.IndexOf(DUMY) + 1
         If rc > 0 Then
             DUMY = Big5UniIndex.Substring((rc - 4) - 1, 4)
         Else : DUMY = maUni.ToString("X")
         End If
-        ketqua = DUMY
-        Return ketqua
+        Return DUMY
     End Function
     Public Shared ChnFontName As String = "", ChnFontSize As Int16 = 12, VnFontName As String = "", VnFontSize As Int16 = 12
 End Class

@@ -118,7 +118,6 @@ Namespace OBTARIX.Business
 
         End Sub
         Public Shared Function getTag(ByVal strKey As String) As String
-            Dim setting As NameValueCollection = m_settings
             Dim a As String = Nothing
 
             ' Returns Nothing when the key is unknown.
@@ -212,8 +211,6 @@ Namespace OBTARIX.Business
                 ' Populate the DS
                 Dim ds As New DataSet()
                 da.Fill(ds, "hs_config")
-                Dim dt As DataTable = ds.Tables("hs_config")
-                napCauHinh.Copy()
                 da.Update(napCauHinh)
             Catch ex As Exception
                 Console.WriteLine("Error: " & ex.ToString)

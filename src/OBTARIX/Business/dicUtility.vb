@@ -36,9 +36,7 @@ Namespace OBTARIX.Business
         End Sub
 
         Public Shared Function getPath(ByVal strFileName As String) As String
-            Dim strPath As String
-            strPath = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strFileName)
-            Return strPath
+            Return Path.Combine(AppDomain.CurrentDomain.BaseDirectory, strFileName)
 
         End Function
 
