@@ -211,9 +211,9 @@ Partial Public Class ClickServer
         ' Only a drag with the left button moves the form.
         If e.Button <> MouseButtons.Left Then Exit Sub
         ReleaseCapture()
-        ' With mouse capture released, sending WM_NCLBUTTONDOWN with hit test 2 (HTCAPTION) lets
+        ' With mouse capture released, sending WM_NCLBUTTONDOWN with hit test HTCAPTION lets
         ' the tool strip drag the borderless form.
-        SendMessage(Me.Handle.ToInt32(), WM_NCLBUTTONDOWN, 2, 0)
+        SendMessage(Me.Handle.ToInt32(), WM_NCLBUTTONDOWN, HTCAPTION, 0)
     End Sub
 
     Private Sub toolStripButton2_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles toolStripButton2.Click
