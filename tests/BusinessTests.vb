@@ -1,12 +1,12 @@
 Imports System.IO
 Imports OBTARIX.Business
 
-''' <summary>J12-J14: settings, word files and code conversion, from App.exe's folder.</summary>
+''' <summary>Settings, word files and code conversion, from App.exe's folder.</summary>
 Public Class BusinessTests
     Private Shared ReadOnly ChuNom As String = ChrW(&HD846) & ChrW(&HDE38)
 
     <Fact>
-    Public Sub J12_SettingsAreReadAndAnAddedConfigKeyIsStored()
+    Public Sub SettingsAreReadAndAnAddedConfigKeyIsStored()
         Ui.Run(Sub() Ui.OpenMain().mnuSetting.PerformClick())
         Assert.Equal("Từ điển Hán Nôm Việt" & vbLf & "1.1" & vbLf & "TELEX" & vbLf & "HueMinh" & vbLf, Ui.Messages.Single())
         Assert.Equal("TELEX", dicConfig.getTag("InputMethod"))
@@ -23,7 +23,7 @@ Public Class BusinessTests
     End Sub
 
     <Fact>
-    Public Sub J13_WordFilesGiveKeysIndexesAndTheWordsOfAnEntry()
+    Public Sub WordFilesGiveKeysIndexesAndTheWordsOfAnEntry()
         Dim f As String = Path.GetTempFileName()
         File.WriteAllLines(f, {"hán,12,hà,40", "nam,7"})
         dicReadFile.readtoArray(f)
@@ -52,7 +52,7 @@ Public Class BusinessTests
     End Sub
 
     <Fact>
-    Public Sub J14_CodesAndCharactersBothWays()
+    Public Sub CodesAndCharactersBothWays()
         Dim sc As New SurrogateClass
         Assert.Equal("漢", sc.HexToSurrogate("6F22"))
         Assert.Equal(ChuNom, sc.HexToSurrogate("21A38"))
@@ -63,7 +63,7 @@ Public Class BusinessTests
     End Sub
 
     <Fact>
-    Public Sub J14_VietnameseAndBig5ConversionsConvertTheirWholeInput()
+    Public Sub VietnameseAndBig5ConversionsConvertTheirWholeInput()
         Module1.DocBien(0)
         Assert.Equal("ddi", Module1.VNIcode_Telex("d-i"))
         Assert.Equal("đi", Module1.VNI_UNICODE("ñi"))
@@ -78,7 +78,7 @@ Public Class BusinessTests
     End Sub
 
     <Fact>
-    Public Sub J14_UtilityCutsLinesJoinsPathsAndJumpsInLists()
+    Public Sub UtilityCutsLinesJoinsPathsAndJumpsInLists()
         Assert.Equal("30", dicUtility.getSubLine("30 口", " "))
         Assert.Throws(Of ArgumentOutOfRangeException)(Function() dicUtility.getSubLine("30", " "))
         Assert.Equal(Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "HSdict.dat"), dicUtility.getPath("HSdict.dat"))

@@ -1,6 +1,6 @@
 Imports HanNomVietDict
 
-''' <summary>J1-J5: the main window and its dictionary lookups, on the sample HSdict.dat.</summary>
+''' <summary>The main window and its dictionary lookups, on the sample HSdict.dat.</summary>
 Public Class MainWindowTests
 
     Private Shared Function Items(ByVal lb As ListBox) As String()
@@ -8,7 +8,7 @@ Public Class MainWindowTests
     End Function
 
     <Fact>
-    Public Sub J1_ProgramMainOpensTheMainWindowWithMenuAndLists()
+    Public Sub ProgramMainOpensTheMainWindowWithMenuAndLists()
         Dim seen As frmDict = Nothing
         Ui.Run(Sub()
                    Dim tm As New Timer With {.Interval = 300}
@@ -29,7 +29,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub J2_TypingAPrefixListsTheIndexOfTheChosenDictionary()
+    Public Sub TypingAPrefixListsTheIndexOfTheChosenDictionary()
         Ui.Run(Sub()
                    Dim f As frmDict = Ui.OpenMain()
                    f.txtWord.Text = "h"
@@ -48,7 +48,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub J3_ChoosingAnEntryShowsItsMeaningOrTheNote()
+    Public Sub ChoosingAnEntryShowsItsMeaningOrTheNote()
         Ui.Run(Sub()
                    Dim f As frmDict = Ui.OpenMain()
                    f.cmbType.SelectedIndex = 0
@@ -78,7 +78,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub J4_AReadingListsItsCharactersAndOneShowsItsMeaningAndInfo()
+    Public Sub AReadingListsItsCharactersAndOneShowsItsMeaningAndInfo()
         Ui.Run(Sub()
                    Dim f As frmDict = Ui.OpenMain()
                    f.txtWord.Text = "hà"
@@ -103,7 +103,7 @@ Public Class MainWindowTests
     End Sub
 
     <Fact>
-    Public Sub J5_AStrokeCountListsRadicalsAndARadicalItsCharacters()
+    Public Sub AStrokeCountListsRadicalsAndARadicalItsCharacters()
         Ui.Run(Sub()
                    Dim f As frmDict = Ui.OpenMain()
                    f.cmbSonet.SelectedItem = "3"

@@ -2,12 +2,12 @@ Imports System.IO
 Imports System.Reflection
 Imports HanNomVietDict
 
-''' <summary>J6-J11: the tools the main window's menu opens.</summary>
+''' <summary>The tools the main window's menu opens.</summary>
 Public Class ToolTests
     Private Shared ReadOnly ChuNom As String = ChrW(&HD846) & ChrW(&HDE38)
 
     <Fact>
-    Public Sub J6_UpdateWarnsRefusesAnExistingCodeAndSavesANewOne()
+    Public Sub UpdateWarnsRefusesAnExistingCodeAndSavesANewOne()
         Ui.Run(Sub()
                    Dim f As frmDict = Ui.OpenMain()
                    f.mnuUpdate.PerformClick()
@@ -39,7 +39,7 @@ Public Class ToolTests
     End Sub
 
     <Fact>
-    Public Sub J7_GlyphImageIsDrawnSavedAndCopied()
+    Public Sub GlyphImageIsDrawnSavedAndCopied()
         Ui.Run(Sub()
                    Dim f As frmDict = Ui.OpenMain()
                    f.mnuFontImage.PerformClick()
@@ -59,7 +59,7 @@ Public Class ToolTests
     End Sub
 
     <Fact>
-    Public Sub J8_RecordingNotesNameTheRecordingsWithNoProcessedCopy()
+    Public Sub RecordingNotesNameTheRecordingsWithNoProcessedCopy()
         ' The tool's Windows folders are, here, names in the current folder.
         Dim rec As String = "D:\My Documents\DebugGhiAmHN\Recordings"
         Directory.CreateDirectory(rec)
@@ -91,7 +91,7 @@ Public Class ToolTests
     End Sub
 
     <Fact>
-    Public Sub J9_ClickSeeOpensAndBuildsThePageOfTheFirstHanCharacter()
+    Public Sub ClickSeeOpensAndBuildsThePageOfTheFirstHanCharacter()
         Ui.Run(Sub()
                    Ui.OpenMain().mnuClickSee.PerformClick()
                    Dim c As ClickServer = ClickServer.DefInstance
@@ -117,7 +117,7 @@ Public Class ToolTests
     End Sub
 
     <Fact>
-    Public Sub J10_ScreenshotPutsTheWindowOnTheClipboard()
+    Public Sub ScreenshotPutsTheWindowOnTheClipboard()
         Ui.Run(Sub()
                    Dim f As frmDict = Ui.OpenMain()
                    Clipboard.Clear()
@@ -128,7 +128,7 @@ Public Class ToolTests
     End Sub
 
     <Fact>
-    Public Sub J11_SystemInfoShowsTheMachinesFacts()
+    Public Sub SystemInfoShowsTheMachinesFacts()
         Ui.Run(Sub() Ui.OpenMain().mnuSysInfo.PerformClick())
         Assert.StartsWith("THÔNG TIN HỆ THỐNG - SYSTEM INFO", Ui.Messages.Single())
         Assert.Contains("Machine name : " & Environment.MachineName, Ui.Messages.Single())
